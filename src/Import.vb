@@ -132,6 +132,11 @@ Public Class Import
         PictureBox2.Visible = False
     End Sub
 
+    Private Sub PictureBox2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        tzi6KdeW18Bh6dEEOEFpiA.Text = File.ReadAllText(TextBox1.Text)
+        SaveFileDialog1.ShowDialog()
+    End Sub
+
     Private Sub PictureBox1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseLeave
         PictureBox2.Visible = True
     End Sub

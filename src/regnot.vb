@@ -5,21 +5,21 @@ Public Class regnot
     Inherits System.Windows.Forms.Form
 #Region "Upgrade Support "
     ''' <summary>
-    ''' Creates a new Form1 when none exists or the last one was disposed. The flag is True only
+    ''' Creates a new Import when none exists or the last one was disposed. The flag is True only
     ''' while that constructor runs.
     ''' </summary>
-    Private Shared m_vb6FormDefInstance As Form1
+    Private Shared m_vb6FormDefInstance As Import
     Private Shared m_InitializingDefInstance As Boolean
-    Public Shared Property DefInstance() As Form1
+    Public Shared Property DefInstance() As Import
         Get
             If m_vb6FormDefInstance Is Nothing OrElse m_vb6FormDefInstance.IsDisposed Then
                 m_InitializingDefInstance = True
-                m_vb6FormDefInstance = New Form1
+                m_vb6FormDefInstance = New Import
                 m_InitializingDefInstance = False
             End If
             DefInstance = m_vb6FormDefInstance
         End Get
-        Set(ByVal Value As Form1)
+        Set(ByVal Value As Import)
             m_vb6FormDefInstance = Value
         End Set
     End Property
@@ -651,10 +651,10 @@ Public Class regnot
         Me.Hide()
     End Sub
     ''' <summary>
-    ''' Each call shows a new Form1, separate from DefInstance.
+    ''' Each call shows a new Import, separate from DefInstance.
     ''' </summary>
     Public Sub LoadProgram()
-        Dim Countdown As New Form1
+        Dim Countdown As New Import
         Countdown.Show()
     End Sub
 End Class
