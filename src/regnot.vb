@@ -113,13 +113,13 @@ Public Class regnot
             Me.Hide()
         Else
             GetDaysLeft("5006751")
+            ' Fills Date1 with the stored first-run date and Date2 with today. It then calls DayDif,
+            ' which sets DaysLeft before the bar, the check and the label read it.
+            DateProcess()
             FillProgressBar()
             CheckOKProceed()
             Label4.Text = DaysLeft & " Days"
         End If
-        ' Fills Date1 with the stored first-run date and Date2 with today. It then calls DayDif,
-        ' which sets DaysLeft.
-        DateProcess()
         ' Re-enables Timer1 so Timer1_Tick runs once more after Load.
         Timer1.Enabled = True
     End Sub
