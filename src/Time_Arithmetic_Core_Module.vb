@@ -336,11 +336,11 @@ Format_Error:
         If Temp_Z = 0 Then
             Temp_Z = "00"
         Else
-            Temp_Z = Format(Temp_Z, "0#")
+            Temp_Z = Format(Val(Temp_Z), "0#")
         End If
 
         If Not Y = "00" Then
-            Y = Format(Y, "0#")
+            Y = Format(Val(Y), "0#")
         End If
 
         If Not K = "00.0" Then
