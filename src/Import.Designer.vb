@@ -128,7 +128,7 @@ Partial Class Import
         '
         'OpenFileDialog1
         '
-        Me.OpenFileDialog1.Filter = "Microsoft Word Web Pages|*.mht|HTML Web Pages|*.html *.htm|Text Files|*.txt"
+        Me.OpenFileDialog1.Filter = "Microsoft Word Web Pages|*.mht|HTML Web Pages|*.html;*.htm|Text Files|*.txt"
         '
         'tzi6KdeW18Bh6dEEOEFpiA
         '

@@ -45,6 +45,28 @@ Public Class ImportTests
                End Sub)
     End Sub
 
+    <Fact> Public Sub TheHtmlFilterListsBothHtmlEndings()
+        Dim Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(Folder)
+        For Each Name As String In {"a.html", "b.htm", "c.txt"}
+            IO.File.WriteAllText(IO.Path.Combine(Folder, Name), "")
+        Next
+        Dim Listed As New List(Of String)
+        UI.Run(Sub()
+                   Dim Window As New Import
+                   Window.Show()
+                   Window.OpenFileDialog1.InitialDirectory = Folder
+                   UI.Answer("Open", Sub(Dialog)
+                                         Dialog.Controls.OfType(Of ComboBox).First(Function(C) C.GetType() Is GetType(ComboBox) AndAlso C.DropDownStyle = ComboBoxStyle.DropDownList).SelectedIndex = 1
+                                         UI.Pump()
+                                         Listed.AddRange(Dialog.Controls.OfType(Of ListView).Single().Items.Cast(Of ListViewItem).Select(Function(Item) Item.Text))
+                                         UI.Press(Dialog, "Cancel")
+                                     End Sub)
+                   Window.Button1.PerformClick()
+               End Sub)
+        Assert.Equal({"a.html", "b.htm"}, Listed.OrderBy(Function(Name) Name))
+    End Sub
+
     <Fact> Public Sub ThePictureAtTheLowerLeftHidesTheConsole()
         UI.Run(Sub()
                    Dim Window As New Import
