@@ -26,7 +26,8 @@ Module Daytime
         Dim Reply As String = New StreamReader(Client.GetStream()).ReadToEnd()
         Client.Close()
         Dim Fields() As String = Reply.Split(New Char() {" "c, vbLf, vbCr}, StringSplitOptions.RemoveEmptyEntries)
-        Return Date.ParseExact(Fields(1) & " " & Fields(2), "yy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture, _
+        ' NIST's YY counts from 2000; "yy" alone would read 30 as 1930.
+        Return Date.ParseExact("20" & Fields(1) & " " & Fields(2), "yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture, _
             DateTimeStyles.AssumeUniversal Or DateTimeStyles.AdjustToUniversal)
     End Function
 

@@ -89,19 +89,22 @@ Public Class ImportTests
         AppDomain.CurrentDomain.SetData("Set", Daytime.SetWindowsClock(Daytime.GetTime()))
     End Sub
 
-    <Fact> Public Sub ClockIsSetOnlyWhenFarFromTheServersTime()
+    <Theory>
+    <InlineData("52061 01-06-01", 2001, 6, 5)>
+    <InlineData("62502 30-01-01", 2030, 1, 2)>
+    Public Sub ClockIsSetOnlyWhenFarFromTheServersTime(ByVal ServerDate As String, ByVal Year As Short, ByVal Month As Short, ByVal DayOfWeek As Short)
         Dim Before As ClockTime
         Dim CallsBefore As Integer = StubLastSetSystemTime(Before)
         Assert.False(Daytime.WindowsClockIncorrect())
 
-        ' A daytime server of the test's own, at another loopback address, 25 years behind.
+        ' A daytime server of the test's own, at another loopback address, far from the clock.
         Dim Skewed As New TcpListener(IPAddress.Parse("127.0.0.2"), 13)
         Skewed.Start()
         Dim Serving As New Thread(Sub()
                                       Try
                                           For Answers As Integer = 1 To 2
                                               Using Client As TcpClient = Skewed.AcceptTcpClient()
-                                                  Dim Line As Byte() = Text.Encoding.ASCII.GetBytes(vbLf & "52061 01-06-01 12:00:00 50 0 0  50.0 UTC(NIST) * " & vbLf)
+                                                  Dim Line As Byte() = Text.Encoding.ASCII.GetBytes(vbLf & ServerDate & " 12:00:00 50 0 0  50.0 UTC(NIST) * " & vbLf)
                                                   Client.GetStream().Write(Line, 0, Line.Length)
                                               End Using
                                           Next
@@ -121,7 +124,7 @@ Public Class ImportTests
             Assert.True(CBool(Domain.GetData("Set")))
             Dim Recorded As ClockTime
             Assert.Equal(CallsBefore + 1, StubLastSetSystemTime(Recorded))
-            Assert.Equal({2001S, 6S, 5S, 1S, 12S, 0S, 0S}, {Recorded.Year, Recorded.Month, Recorded.DayOfWeek, Recorded.Day, Recorded.Hour, Recorded.Minute, Recorded.Second})
+            Assert.Equal({Year, Month, DayOfWeek, 1S, 12S, 0S, 0S}, {Recorded.Year, Recorded.Month, Recorded.DayOfWeek, Recorded.Day, Recorded.Hour, Recorded.Minute, Recorded.Second})
         Finally
             AppDomain.Unload(Domain)
             Skewed.Stop()
