@@ -116,15 +116,15 @@ Public Class Import
         GetUserName = StrBuff.Substring(0, StrBuff.IndexOf(Chr(0)))
     End Function
 
-    Private Sub PictureBox7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox7.MouseEnter
+    Private Sub PictureBox7_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox7.MouseEnter
         PictureBox7.Visible = False
     End Sub
 
-    Private Sub PictureBox1_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseLeave
+    Private Sub RestorePictureBox7(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseLeave
         PictureBox7.Visible = True
     End Sub
 
-    Private Sub PictureBox8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox8.MouseEnter
+    Private Sub PictureBox8_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox8.MouseEnter
         PictureBox8.Visible = False
     End Sub
 
@@ -141,7 +141,7 @@ Public Class Import
         PictureBox2.Visible = True
     End Sub
 
-    Private Sub PictureBox5025_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox5.MouseLeave
+    Private Sub PictureBox5_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox5.MouseLeave
         PictureBox8.Visible = True
     End Sub
 
