@@ -108,11 +108,11 @@ Public Class Import
     End Sub
 
     Public Function GetUserName() As String
-        Dim StrBuff As String, lngLen As Integer, lngX As Integer
+        Dim StrBuff As String, lngLen As Integer
         StrBuff = New String(" ", 50)
         lngLen = 50
 
-        lngX = GetUserName(StrBuff, lngLen)
+        GetUserName(StrBuff, lngLen)
         GetUserName = StrBuff.Substring(0, StrBuff.IndexOf(Chr(0)))
     End Function
 
