@@ -654,7 +654,7 @@ Public Class regnot
     ''' Each call shows a new Import, separate from DefInstance.
     ''' </summary>
     Public Sub LoadProgram()
-        Dim Countdown As New Import
-        Countdown.Show()
+        Dim ImportForm As New Import
+        ImportForm.Show()
     End Sub
 End Class
